@@ -1,5 +1,5 @@
 ''' <summary>
-''' Shows a summary grid above a contract grid, each bound in Load to a few rows.
+''' Shows a summary grid above a contract grid, each bound in Load to sample rows.
 ''' </summary>
 Public Class ExampleForm
     Inherits Form

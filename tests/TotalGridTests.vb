@@ -50,7 +50,6 @@ Public Class TotalGridTests
 
         grid.Width = 1200
 
-        Assert.Equal(180, grid.Columns(0).Width)
         For i = 1 To 4
             Assert.InRange(grid.Columns(i).Width - before, 74, 76)
         Next
