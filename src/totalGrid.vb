@@ -77,13 +77,11 @@ Public Class totalGrid
     ''' Puts the bar on the right edge, CAPTIONHEIGHT from the top and inside the border.
     ''' </summary>
     Private Sub ShowScrollBars(sender As Object, e As EventArgs)
-        Dim w As Integer, l As System.Drawing.Point, s As System.Drawing.Size
+        Dim w As Integer
         If Not VerticalScrollBar.Visible Then
             w = VerticalScrollBar.Width
-            l = New Point(Me.ClientRectangle.Width - w - BORDERWIDTH, CAPTIONHEIGHT)
-            s = New System.Drawing.Size(w, Me.ClientRectangle.Height - CAPTIONHEIGHT - BORDERWIDTH)
-            VerticalScrollBar.Location = l
-            VerticalScrollBar.Size = s
+            VerticalScrollBar.Location = New Point(Me.ClientRectangle.Width - w - BORDERWIDTH, CAPTIONHEIGHT)
+            VerticalScrollBar.Size = New Size(w, Me.ClientRectangle.Height - CAPTIONHEIGHT - BORDERWIDTH)
             VerticalScrollBar.Show()
         End If
     End Sub
@@ -94,7 +92,7 @@ Public Class totalGrid
             ' Example: Width 900, 5 columns, 17 px bar: (900-2-180-17)/4 = 175.25, stored as 175.
             Dim widthColumns As Integer = (Me.Width - BORDERWIDTH - Columns(0).Width - (VerticalScrollBar.Width)) / (Columns.Count - 1)
             Console.WriteLine("RESIZE     width: {0}   cntColumns: {1} ({2}:{3})",
-                              Me.Width.ToString, Columns.Count,
+                              Me.Width, Columns.Count,
                               Me.Width - BORDERWIDTH - Columns(0).Width - (VerticalScrollBar.Width),
                               widthColumns)
 
