@@ -56,15 +56,15 @@ Public Class totalGrid
         MODE_ = mode_val
         ' Field initializers run before this body, so both lists exist here. "Итоги" gives 5
         ' headers and any other value gives 7. Setting mode later does not reselect them.
-        nameHeaders = IIf(mode_val = "Итоги", nameHeaders_1, nameHeaders_2)
+        nameHeaders = IIf(mode_val = "Итоги", nameHeaders_Итоги, nameHeaders_Договоры)
     End Sub
 
-    Dim nameHeaders_1 As New List(Of String) From {
+    Dim nameHeaders_Итоги As New List(Of String) From {
         "Наименование лесничества", "Количество договоров из 6 ОИП, в шт",
         "Площадь договоров из 6 ОИП, в га", "Количество договоров по сервитуту, в шт", "Площадь договоров по сервитуту, в га"
         }
 
-    Dim nameHeaders_2 As New List(Of String) From {
+    Dim nameHeaders_Договоры As New List(Of String) From {
         "Наименование лесничества", "Номер договора", "Дата договора",
          "Заготовка древесины от других видов(1), всего," & vbCrLf & "тыс м3",
         "Заготовка древесины от других видов(1), хвойное, " & vbCrLf & "тыс м3",
